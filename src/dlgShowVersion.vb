@@ -1,0 +1,19 @@
+''' <summary>
+''' バージョン情報ダイアログ（モーダル）
+''' </summary>
+Friend Class dlgShowVersion
+
+    Friend Sub New()
+        ' この呼び出しは、Windows フォーム デザイナで必要です。
+        InitializeComponent()
+
+        With My.Application.Info
+            LBL_TITLE.Text = .Title
+            LBL_VERSION.Text = "Ver" & .Version.ToString
+            LBL_COPYRIGHT.Text = .Copyright
+        End With
+
+        Call GP_AdjustFormSizeByDpi(Me)
+    End Sub
+
+End Class

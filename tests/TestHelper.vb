@@ -1,0 +1,96 @@
+' The tests share one display, CUPS and the program's settings: they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Test helpers: pump the WinForms message loop on the test's thread, answer the program's
+''' modal dialogs while they are shown, and read or set CUPS's default printer.
+''' </summary>
+Friend Module TestHelper
+
+    Private ReadOnly g_objErrors As New List(Of Exception)
+
+    Sub New()
+        ' An exception in an event handler would otherwise open Mono's error dialog and hang.
+        AddHandler Application.ThreadException, Sub(s, e) g_objErrors.Add(e.Exception)
+    End Sub
+
+    ''' <summary>
+    ''' Pumps messages until blnDone() is True or intTimeout ms have passed; rethrows a handler's
+    ''' exception.
+    ''' </summary>
+    Friend Function PumpUntil(ByVal blnDone As Func(Of Boolean), Optional ByVal intTimeout As Integer = 5000) As Boolean
+        Dim objWatch = Stopwatch.StartNew()
+        Do
+            Application.DoEvents()
+            If g_objErrors.Count > 0 Then
+                Dim ex = g_objErrors(0)
+                g_objErrors.Clear()
+                Throw New Exception("Handler failed", ex)
+            End If
+            If blnDone() Then Return True
+            Threading.Thread.Sleep(10)
+        Loop While objWatch.ElapsedMilliseconds < intTimeout
+        Return False
+    End Function
+
+    Friend Sub Pump(Optional ByVal intMilliseconds As Integer = 300)
+        PumpUntil(Function() False, intMilliseconds)
+    End Sub
+
+    ''' <summary>
+    ''' Runs objAction on the next dialog of type T once it is shown, from a timer that the
+    ''' modal loop of ShowDialog keeps ticking.
+    ''' </summary>
+    Friend Sub OnDialog(Of T As Form)(ByVal objAction As Action(Of T))
+        Dim objTimer As New Timer With {.Interval = 50}
+        Dim intSeen As Integer = 0
+        AddHandler objTimer.Tick,
+            Sub()
+                Dim objForm = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                If objForm Is Nothing Then Return
+                intSeen += 1
+                ' One more tick, so that the dialog's own Shown work is done.
+                If intSeen < 2 Then Return
+                objTimer.Dispose()
+                objAction(objForm)
+            End Sub
+        objTimer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' A key as a form handles it in ProcessDialogKey: Enter clicks AcceptButton, Esc CancelButton.
+    ''' </summary>
+    Friend Sub PressKey(ByVal objForm As Form, ByVal intKey As Keys)
+        GetType(Form).GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+            .Invoke(objForm, New Object() {intKey})
+    End Sub
+
+    Friend Function Run(ByVal strFile As String, ByVal strArgs As String) As String
+        Dim objInfo As New ProcessStartInfo(strFile, strArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using objProcess = Process.Start(objInfo)
+            Dim strOut = objProcess.StandardOutput.ReadToEnd()
+            objProcess.WaitForExit()
+            Return strOut
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' CUPS's default printer, as `lpstat -d` says it.
+    ''' </summary>
+    Friend Function CupsDefault() As String
+        Return Run("lpstat", "-d").Split(":"c).Last().Trim()
+    End Function
+
+    ''' <summary>
+    ''' Sets CUPS's default from outside the program, and re-reads the queues so that Mono sees it.
+    ''' </summary>
+    Friend Sub SetCupsDefault(ByVal strName As String)
+        Run("lpoptions", "-d " & strName)
+        Dim intCount = Drawing.Printing.PrinterSettings.InstalledPrinters.Count
+    End Sub
+
+    Friend Function CupsPrinters() As String()
+        Return Drawing.Printing.PrinterSettings.InstalledPrinters.Cast(Of String)().OrderBy(Function(s) s, StringComparer.Ordinal).ToArray()
+    End Function
+
+End Module
