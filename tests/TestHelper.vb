@@ -94,3 +94,44 @@ Friend Module TestHelper
     End Function
 
 End Module
+
+''' <summary>
+''' A test of the program: it starts from default settings with the first CUPS queue as the
+''' default, and closes every window that is left open.
+''' </summary>
+Public MustInherit Class ProgramTest
+    Implements IDisposable
+
+    Protected ReadOnly g_tblPrinters As String() = CupsPrinters()
+
+    Protected Sub New()
+        Settings.Reset()
+        SetCupsDefault(g_tblPrinters(0))
+    End Sub
+
+    Friend Shared ReadOnly Property Settings As Global.ChangeDefaultPrinter1.My.MySettings
+        Get
+            Return Global.ChangeDefaultPrinter1.My.MySettings.Default
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shows the main window as MyApplication does (its default instance), once its Shown work is done.
+    ''' </summary>
+    Friend Shared Function StartProgram() As Global.ChangeDefaultPrinter1.frmChangeDefaultPrinter1
+        Dim objForm = Global.ChangeDefaultPrinter1.My.MyProject.Forms.frmChangeDefaultPrinter1
+        objForm.Show()
+        PumpUntil(Function() objForm.Timer1.Enabled)
+        Pump()
+        Return objForm
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each objForm In Application.OpenForms.Cast(Of Form)().ToList()
+            objForm.Close()
+            objForm.Dispose()
+        Next
+        Pump(100)
+    End Sub
+
+End Class

@@ -1,0 +1,31 @@
+Imports ChangeDefaultPrinter1
+
+Public Class PrinterTests
+    Inherits ProgramTest
+
+    <Fact>
+    Public Sub MainWindow_ListsTheCupsQueues_WithTheDefaultSelected()
+        SetCupsDefault(g_tblPrinters(1))
+        Dim frm = StartProgram()
+        Assert.Equal(g_tblPrinters, frm.CBO_PRINTERS.Items.Cast(Of String)().ToArray())
+        Assert.Equal(g_tblPrinters(1), frm.CBO_PRINTERS.Text)
+    End Sub
+
+    <Fact>
+    Public Sub PickingAPrinterInTheList_MakesItCupsDefault()
+        Dim frm = StartProgram()
+        frm.CBO_PRINTERS.SelectedIndex = 2
+        Pump()
+        Assert.Equal(g_tblPrinters(2), CupsDefault())
+    End Sub
+
+    <Fact>
+    Public Sub SetDefaultPrinter_EmptyNameChangesNothing_UnknownNameFails()
+        Dim strMessage As String = String.Empty
+        Assert.True(FP_SetDefaultPrinter(String.Empty, strMessage))
+        Assert.Equal(g_tblPrinters(0), CupsDefault())
+        Assert.False(FP_SetDefaultPrinter("No_Such_Printer", strMessage))
+        Assert.Equal(g_tblPrinters(0), CupsDefault())
+    End Sub
+
+End Class
