@@ -27,6 +27,7 @@ Public Class frmChangeDefaultPrinter1
     Private g_tblListPrinters() As String = Nothing                 'プルダウンメニュー項目配列
     Private g_tblOmitPrinters() As String = Nothing                 '除外するプリンタ
     Private g_blnUpdateOmitPrinters As Boolean = False              '除外するプリンタを更新した時、True
+    Private g_blnLoaded As Boolean = False                          'Load イベント発生済みの時、True
     '**************************************************
 
     '   コンストラクタ
@@ -103,6 +104,17 @@ Public Class frmChangeDefaultPrinter1
             End If
 
         End If
+
+    End Sub
+
+    'Load イベント発生処理
+    Protected Overrides Sub OnLoad(e As EventArgs)
+
+        ' Mono raises Load again when ShowInTaskbar recreates the window handle (GP_ShowForm);
+        ' Windows raises it once. A second Load would re-read the settings and stop the clicks.
+        If (g_blnLoaded = True) Then Exit Sub
+        g_blnLoaded = True
+        MyBase.OnLoad(e)
 
     End Sub
 
@@ -273,6 +285,7 @@ Public Class frmChangeDefaultPrinter1
                     Call MessageBox2.DialogShow(Me, strMessage, "通常使うプリンタの変更", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
 
                 End If
+                Timer1.Start()
 
                 '以上、オリジナルの処理
 
@@ -591,6 +604,7 @@ Public Class frmChangeDefaultPrinter1
                                 Call MessageBox2.DialogShow(Me, strMessage, "通常使うプリンタの変更", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
 
                             End If
+                            Timer1.Start()
 
 
                     End Select

@@ -11,4 +11,30 @@ Public Class MessageBox2Tests
         Assert.Equal(DialogResult.OK, MessageBox2.DialogShow(Nothing, "M", "T", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1))
     End Sub
 
+    <Theory>
+    <InlineData(MessageBoxButtons.OK, MessageBoxDefaultButton.Button1, "OK", DialogResult.OK, DialogResult.OK)>
+    <InlineData(MessageBoxButtons.OKCancel, MessageBoxDefaultButton.Button2, "OK|キャンセル", DialogResult.Cancel, DialogResult.Cancel)>
+    <InlineData(MessageBoxButtons.RetryCancel, MessageBoxDefaultButton.Button1, "再試行(&R)|キャンセル", DialogResult.Retry, DialogResult.Cancel)>
+    <InlineData(MessageBoxButtons.YesNo, MessageBoxDefaultButton.Button2, "はい(&Y)|いいえ(&N)", DialogResult.No, DialogResult.None)>
+    <InlineData(MessageBoxButtons.YesNoCancel, MessageBoxDefaultButton.Button3, "はい(&Y)|いいえ(&N)|キャンセル", DialogResult.Cancel, DialogResult.Cancel)>
+    <InlineData(MessageBoxButtons.AbortRetryIgnore, MessageBoxDefaultButton.Button2, "中止(&A)|再試行(&R)|無視(&I)", DialogResult.Retry, DialogResult.None)>
+    Public Sub ButtonSets_ShowTheirButtonsInOrder_EnterTakesTheDefault_EscAndCloseBoxOnlyWhereACancelExists(
+            ByVal intButtons As MessageBoxButtons, ByVal intDefault As MessageBoxDefaultButton,
+            ByVal strCaptions As String, ByVal intEnter As DialogResult, ByVal intEsc As DialogResult)
+        Dim strShown As String = Nothing
+        Dim intEscShown As DialogResult = DialogResult.None
+        Dim blnControlBox As Boolean
+        OnDialog(Of dlgMessageBox2)(
+            Sub(d)
+                strShown = String.Join("|", {d.Button1, d.Button2, d.Button3}.Where(Function(b) b.Visible).OrderBy(Function(b) b.Left).Select(Function(b) b.Text))
+                If d.CancelButton IsNot Nothing Then intEscShown = CType(CType(d.CancelButton, Button).Tag, DialogResult)
+                blnControlBox = d.ControlBox
+                PressKey(d, Keys.Enter)
+            End Sub)
+        Assert.Equal(intEnter, MessageBox2.DialogShow(Nothing, "M", "T", intButtons, MessageBoxIcon.None, intDefault))
+        Assert.Equal(strCaptions, strShown)
+        Assert.Equal(intEsc, intEscShown)
+        Assert.Equal(intEsc <> DialogResult.None, blnControlBox)
+    End Sub
+
 End Class

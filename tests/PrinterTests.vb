@@ -20,6 +20,15 @@ Public Class PrinterTests
     End Sub
 
     <Fact>
+    Public Sub Window_FollowsADefaultChangedOutsideIt_AfterAPick()
+        Dim frm = StartProgram()
+        frm.CBO_PRINTERS.SelectedIndex = 1
+        Pump()
+        SetCupsDefault(g_tblPrinters(2))
+        Assert.True(PumpUntil(Function() frm.CBO_PRINTERS.Text = g_tblPrinters(2), 6000))
+    End Sub
+
+    <Fact>
     Public Sub SetDefaultPrinter_EmptyNameChangesNothing_UnknownNameFails()
         Dim strMessage As String = String.Empty
         Assert.True(FP_SetDefaultPrinter(String.Empty, strMessage))

@@ -22,6 +22,8 @@ Friend Module TestHelper
         Dim objWatch = Stopwatch.StartNew()
         Do
             Application.DoEvents()
+            ' Mono's DoEvents does not raise Idle, which a message loop raises once it has nothing to do.
+            Application.RaiseIdle(EventArgs.Empty)
             If g_objErrors.Count > 0 Then
                 Dim ex = g_objErrors(0)
                 g_objErrors.Clear()
@@ -52,9 +54,26 @@ Friend Module TestHelper
                 ' One more tick, so that the dialog's own Shown work is done.
                 If intSeen < 2 Then Return
                 objTimer.Dispose()
-                objAction(objForm)
+                Try
+                    objAction(objForm)
+                Catch ex As Exception
+                    ' Closed, so that ShowDialog returns and the test fails instead of hanging.
+                    g_objErrors.Add(ex)
+                    objForm.Close()
+                End Try
             End Sub
         objTimer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Hands the text of the next MessageBox2 dialog to objText, and answers it with its first button.
+    ''' </summary>
+    Friend Sub OnMessage(ByVal objText As Action(Of String))
+        OnDialog(Of Global.ChangeDefaultPrinter1.dlgMessageBox2)(
+            Sub(d)
+                objText(d.TXT_MESSAGE.Text)
+                d.Button1.PerformClick()
+            End Sub)
     End Sub
 
     ''' <summary>
@@ -105,7 +124,12 @@ Public MustInherit Class ProgramTest
     Protected ReadOnly g_tblPrinters As String() = CupsPrinters()
 
     Protected Sub New()
-        Settings.Reset()
+        ' Every setting back to its default, saved (Mono's Reset leaves the saved values in place).
+        For Each objProperty As Configuration.SettingsProperty In Settings.Properties
+            Settings(objProperty.Name) = If(objProperty.DefaultValue Is Nothing, Nothing,
+                ComponentModel.TypeDescriptor.GetConverter(objProperty.PropertyType).ConvertFromInvariantString(CStr(objProperty.DefaultValue)))
+        Next
+        Settings.Save()
         SetCupsDefault(g_tblPrinters(0))
     End Sub
 
@@ -121,13 +145,16 @@ Public MustInherit Class ProgramTest
     Friend Shared Function StartProgram() As Global.ChangeDefaultPrinter1.frmChangeDefaultPrinter1
         Dim objForm = Global.ChangeDefaultPrinter1.My.MyProject.Forms.frmChangeDefaultPrinter1
         objForm.Show()
-        PumpUntil(Function() objForm.Timer1.Enabled)
+        Assert.True(PumpUntil(Function() objForm.Timer1.Enabled), "The main window did not come up")
         Pump()
         Return objForm
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each objForm In Application.OpenForms.Cast(Of Form)().ToList()
+        Dim tblForms = Application.OpenForms.Cast(Of Form)().ToList()
+        ' Mono's OpenForms loses a window whose handle was recreated (into the tray).
+        tblForms.Add(Global.ChangeDefaultPrinter1.My.MyProject.Forms.m_frmChangeDefaultPrinter1)
+        For Each objForm In tblForms.Where(Function(f) f IsNot Nothing AndAlso Not f.IsDisposed).Distinct().ToList()
             objForm.Close()
             objForm.Dispose()
         Next
