@@ -48,7 +48,7 @@ Friend Class dlgOmitPrinters
                 Call GP_SetColumnInfo(utypDGVCol, "レ", 25, _
                         DataGridViewContentAlignment.MiddleCenter, _
                         DataGridViewColumnSortMode.NotSortable, _
-                        "", True)
+                        "", False)
                 Call GP_SetColumnInfo(utypDGVCol, "プリンタ名", 590, _
                         DataGridViewContentAlignment.MiddleLeft, _
                         DataGridViewColumnSortMode.NotSortable, _

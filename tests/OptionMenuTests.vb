@@ -98,7 +98,15 @@ Public Class OptionMenuTests
             Sub(d)
                 blnDefaultLocked = d.DGV_ICHIRAN.Rows(0).Cells(0).ReadOnly
                 objDefaultTick = d.DGV_ICHIRAN.Rows(0).Cells(0).Value
-                d.DGV_ICHIRAN.Rows(1).Cells(0).Value = True
+                ' Ticked as a click does: edit the cell, then commit it as leaving the cell does.
+                With d.DGV_ICHIRAN
+                    .CurrentCell = .Rows(1).Cells(0)
+                    .BeginEdit(False)
+                    CType(.CurrentCell, IDataGridViewEditingCell).EditingCellFormattedValue = True
+                    .NotifyCurrentCellDirty(True)
+                    .EndEdit()
+                    Assert.True(CBool(.Rows(1).Cells(0).Value))
+                End With
                 d.BTN_OK.PerformClick()
             End Sub)
         frm.CMS_OMIT_PRINTERS.PerformClick()
