@@ -656,6 +656,9 @@ Public Class frmChangeDefaultPrinter1
 
         ' Runs every 3000 ms (Timer1.Interval). A new PrintDocument reports the current default,
         ' so a change made outside this app triggers a rebuild.
+        ' Mono keeps the default it read last until the printers are listed again, so they are
+        ' listed first.
+        Dim objPrinters As Printing.PrinterSettings.StringCollection = Printing.PrinterSettings.InstalledPrinters
         Dim objPrintDoc As New Printing.PrintDocument
 
         If (objPrintDoc.PrinterSettings.PrinterName <> g_strDefaultPrinter) Then

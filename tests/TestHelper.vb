@@ -101,11 +101,10 @@ Friend Module TestHelper
     End Function
 
     ''' <summary>
-    ''' Sets CUPS's default from outside the program, and re-reads the queues so that Mono sees it.
+    ''' Sets CUPS's default from outside the program, as `lpoptions -d` in a shell does.
     ''' </summary>
     Friend Sub SetCupsDefault(ByVal strName As String)
         Run("lpoptions", "-d " & strName)
-        Dim intCount = Drawing.Printing.PrinterSettings.InstalledPrinters.Count
     End Sub
 
     Friend Function CupsPrinters() As String()
@@ -143,6 +142,8 @@ Public MustInherit Class ProgramTest
     ''' Shows the main window as MyApplication does (its default instance), once its Shown work is done.
     ''' </summary>
     Friend Shared Function StartProgram() As Global.ChangeDefaultPrinter1.frmChangeDefaultPrinter1
+        ' A new process reads CUPS's default afresh; Mono's copy of it is renewed as that start would.
+        Dim intCount = Drawing.Printing.PrinterSettings.InstalledPrinters.Count
         Dim objForm = Global.ChangeDefaultPrinter1.My.MyProject.Forms.frmChangeDefaultPrinter1
         objForm.Show()
         Assert.True(PumpUntil(Function() objForm.Timer1.Enabled), "The main window did not come up")
