@@ -66,6 +66,11 @@ Public Class frmChangeDefaultPrinter1
         '設定保存
         GP_SaveMySettings()
 
+        'タスクトレイ非表示
+        ' Taken away here, on the UI thread: under Mono a tray icon left to its finalizer can keep
+        ' the process from ending.
+        NotifyIcon1.Visible = False
+
         ' SystemEvents is static and keeps a reference to this form until the handler is removed.
         RemoveHandler Microsoft.Win32.SystemEvents.SessionEnding, AddressOf SystemEvents_SessionEnding
 
