@@ -31,6 +31,8 @@ Friend Class dlgFixDefaultPrinter
 	End Sub
 
 	Private Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+		' Windows keeps a CenterParent dialog inside the screen; Mono does not, so it is done here.
+		GP_FormAdjustLocationInScreen(Me)
 		'プロパティプロシージャによって、g_strFixDefaultPrinter, g_blnFixDefaultPrinter2, g_tblPrinter に値がセットされる
 		g_clsNotUpdate.FatalError = False
 		' A non-empty saved name turns the option on. The setter must not be given Nothing, since

@@ -15,6 +15,11 @@ Friend Class dlgMessageBox2
         TXT_MESSAGE.Font = New Font(g_cnsFontFamily, 9.75!, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
     End Sub
 
+    Private Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        ' Windows keeps a CenterParent dialog inside the screen; Mono does not, so it is done here.
+        Call GP_FormAdjustLocationInScreen(Me)
+    End Sub
+
     ''' <summary>
     ''' 押されたボタン（[Enter]、[Esc]を含む）の Tag の DialogResult で閉じる
     ''' </summary>

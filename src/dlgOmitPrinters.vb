@@ -77,6 +77,9 @@ Friend Class dlgOmitPrinters
 
         Dim blnShowForm As Boolean
 
+        ' Windows keeps a CenterParent dialog inside the screen; Mono does not, so it is done here.
+        Call GP_FormAdjustLocationInScreen(Me)
+
         '初期処理(1)
         With g_clsNotUpdate
             .FatalError = False

@@ -16,4 +16,9 @@ Friend Class dlgShowVersion
         Call GP_AdjustFormSizeByDpi(Me)
     End Sub
 
+    Private Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        ' Windows keeps a CenterParent dialog inside the screen; Mono does not, so it is done here.
+        Call GP_FormAdjustLocationInScreen(Me)
+    End Sub
+
 End Class

@@ -206,6 +206,22 @@ Friend Module modAdjustLocationSize
   End Sub
 
   '*-----------------------------------------------------------------------------------------------*
+  ' Overview  : Adjust Form-Location into the working area of its screen
+  ' Created   : 2026.12.16.
+  '*-----------------------------------------------------------------------------------------------*
+  Friend Sub GP_FormAdjustLocationInScreen(ByRef objForm As System.Windows.Forms.Form)
+    'Working area of the screen the form is on
+    Dim objWorkingArea As System.Drawing.Rectangle = System.Windows.Forms.Screen.FromControl(objForm).WorkingArea
+    Dim objPosition As System.Drawing.Point = objForm.Location
+    ' Right and bottom edges are pulled in first, so a form larger than the area keeps its top-left
+    ' corner on the screen.
+    objPosition.X = Math.Max(objWorkingArea.Left, Math.Min(objPosition.X, objWorkingArea.Right - objForm.Width))
+    objPosition.Y = Math.Max(objWorkingArea.Top, Math.Min(objPosition.Y, objWorkingArea.Bottom - objForm.Height))
+    'Set to form
+    objForm.Location = objPosition
+  End Sub
+
+  '*-----------------------------------------------------------------------------------------------*
   ' Overview  : Save window size, lacation and state
   ' Created   : 2008.05.06.
   '*-----------------------------------------------------------------------------------------------*

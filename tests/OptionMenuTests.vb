@@ -156,16 +156,21 @@ Public Class OptionMenuTests
     End Sub
 
     <Fact>
-    Public Sub Version_ShowsTheProgramsVersion()
+    Public Sub Version_ShowsTheProgramsVersion_WholeOnTheScreen()
+        ' At the first start the window sits at the top of the screen, so a dialog centred on it
+        ' would reach above the screen.
         Dim frm = StartProgram()
         Dim strVersion As String = Nothing
+        Dim blnOnScreen As Boolean = False
         OnDialog(Of dlgShowVersion)(
             Sub(d)
                 strVersion = d.LBL_VERSION.Text
+                blnOnScreen = Screen.FromControl(d).WorkingArea.Contains(d.Bounds)
                 d.BTN_OK.PerformClick()
             End Sub)
         frm.CMS_VERSION.PerformClick()
         Assert.Equal("Ver1.2.1.0", strVersion)
+        Assert.True(blnOnScreen)
     End Sub
 
 End Class
