@@ -87,6 +87,9 @@ Partial Class dlgMessageBox2
         '
         'PNL_BUTTONS
         '
+        Me.PNL_BUTTONS.Controls.Add(Me.Button1)
+        Me.PNL_BUTTONS.Controls.Add(Me.Button2)
+        Me.PNL_BUTTONS.Controls.Add(Me.Button3)
         Me.PNL_BUTTONS.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.PNL_BUTTONS.Name = "PNL_BUTTONS"
         Me.PNL_BUTTONS.Size = New System.Drawing.Size(404, 36)
@@ -115,9 +118,6 @@ Partial Class dlgMessageBox2
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(238, Byte), Integer), CType(CType(238, Byte), Integer), CType(CType(238, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(420, 150)
-        Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.TXT_MESSAGE)
         Me.Controls.Add(Me.PNL_IMAGE)
         Me.Controls.Add(Me.PNL_BUTTONS)

@@ -115,10 +115,14 @@ Module modChangeDefaultPrinter1
                 End If
                 Exit For
             End If
+            objPrinter.Dispose()
         Next
 
 APP_EXIT:
-        objPrinter.Dispose()
+        ' With no printers at all the loop leaves objPrinter Nothing.
+        If objPrinter IsNot Nothing Then objPrinter.Dispose()
+        objPrinters.Dispose()
+        objSearcher.Dispose()
         ' False means either the name was not found or the call failed; strMSG is set only on
         ' failure.
         Return blnFound

@@ -74,12 +74,12 @@ Module modMessageBox2
         With objPanel
 
             ' 初期設定
-            Dim intTop As Integer = .Top + intTopMargin
+            Dim intTop As Integer = intTopMargin
             ' The first gap, measured from the panel's right edge, is the right margin. Each later
             ' gap is 5, set after each placed button.
             Dim intLeft As Integer = intRightMargin
-            ' Positions are computed from the panel width, while Top is taken from the panel's own
-            ' Top. Button widths must already be final before this call.
+            ' Positions are in the panel's own coordinates, computed from its width. Button widths
+            ' must already be final before this call.
             Dim intWid As Integer = .Width
 
             ' アルゴリズムは Button3, Button2, Button1 の順に右から横方向に貼る

@@ -29,12 +29,30 @@ Public Class PrinterTests
     End Sub
 
     <Fact>
-    Public Sub SetDefaultPrinter_EmptyNameChangesNothing_UnknownNameFails()
+    Public Sub SetDefaultPrinter_EmptyNameChangesNothing_UnknownNameOrNoPrinterFails()
         Dim strMessage As String = String.Empty
         Assert.True(FP_SetDefaultPrinter(String.Empty, strMessage))
         Assert.Equal(g_tblPrinters(0), CupsDefault())
         Assert.False(FP_SetDefaultPrinter("No_Such_Printer", strMessage))
         Assert.Equal(g_tblPrinters(0), CupsDefault())
+
+        ' A new thread reads CUPS afresh, here from no scheduler, so it finds no printer at all.
+        Dim blnResult As Boolean = True
+        Dim objError As Exception = Nothing
+        Environment.SetEnvironmentVariable("CUPS_SERVER", "/nonexistent/cups.sock")
+        Dim objThread As New Threading.Thread(
+            Sub()
+                Try
+                    blnResult = FP_SetDefaultPrinter(g_tblPrinters(1), strMessage)
+                Catch ex As Exception
+                    objError = ex
+                End Try
+            End Sub)
+        objThread.Start()
+        objThread.Join()
+        Environment.SetEnvironmentVariable("CUPS_SERVER", Nothing)
+        Assert.Null(objError)
+        Assert.False(blnResult)
     End Sub
 
 End Class

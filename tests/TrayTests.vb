@@ -30,12 +30,15 @@ Public Class TrayTests
     End Sub
 
     <Fact>
-    Public Sub TrayMenu_ChangesTheDefault_BringsTheWindowBack_AndQuits()
+    Public Sub TrayMenu_ChangesTheDefault_FollowsOutsideChanges_BringsTheWindowBack_AndQuits()
         Dim frm = IntoTray()
         TrayItems(frm).First(Function(i) i.Text = g_tblPrinters(1)).PerformClick()
         Pump()
         Assert.Equal(g_tblPrinters(1), CupsDefault())
         Assert.Equal({g_tblPrinters(1)}, Checked(frm))
+        ' The menu goes on following a default changed outside the program.
+        SetCupsDefault(g_tblPrinters(2))
+        Assert.True(PumpUntil(Function() Checked(frm).SequenceEqual({g_tblPrinters(2)}), 6000))
 
         TrayItems(frm).First(Function(i) i.Text = "タスクトレイから出す").PerformClick()
         Pump()

@@ -21,7 +21,8 @@ Public Class ManagementObjectSearcher
             tblNames.Add(strName)
         Next
         tblNames.Sort(StringComparer.Ordinal)
-        Dim strDefault As String = New PrinterSettings().PrinterName
+        ' Mono's PrinterSettings throws when CUPS has no printer, and then there is no default.
+        Dim strDefault As String = If(tblNames.Count = 0, Nothing, New PrinterSettings().PrinterName)
 
         Dim tblPrinters As New List(Of ManagementObject)
         For Each strName As String In tblNames
