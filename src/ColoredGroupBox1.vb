@@ -44,8 +44,10 @@ Public Class ColoredGroupBox1
     ControlPaint.DrawBorder(e.Graphics, objDrawRect, g_objBorderColor, ButtonBorderStyle.Solid)
     ' Must follow DrawBorder: the fill erases the frame line behind the caption, which starts at x
     ' = 6.
-    e.Graphics.FillRectangle(New SolidBrush(Me.BackColor), objDrawText)
-    e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), objDrawText)
+    Using objBackBrush As New SolidBrush(Me.BackColor), objForeBrush As New SolidBrush(Me.ForeColor)
+      e.Graphics.FillRectangle(objBackBrush, objDrawText)
+      e.Graphics.DrawString(Me.Text, Me.Font, objForeBrush, objDrawText)
+    End Using
   End Sub
 
   Public Property BorderColor() As Color

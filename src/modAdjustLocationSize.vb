@@ -285,9 +285,11 @@ Friend Module modAdjustLocationSize
       ByVal objSize As System.Drawing.Size, _
       Optional ByRef objMainScreen As System.Windows.Forms.Screen = Nothing) As Boolean
 
-    ' A saved position of exactly (0,0) counts as unset and is always rejected.
+    ' A saved position of exactly (0,0) counts as unset and is always rejected; the primary screen
+    ' is still reported, for centring.
     If objLocation.X = 0 AndAlso objLocation.Y = 0 Then
       'No settings
+      objMainScreen = Windows.Forms.Screen.PrimaryScreen
       Return False
     End If
 
