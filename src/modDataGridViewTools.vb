@@ -1,4 +1,4 @@
-Module modDataGrigViewTools
+Module modDataGridViewTools
 #Region "DataGridView用定数定義"
     ''DataGridViewの配置(位置)定数
     Friend Const g_cnsDG_ML As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleLeft      '左中央
