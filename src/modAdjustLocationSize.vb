@@ -6,12 +6,12 @@ Friend Module modAdjustLocationSize
   '-------------------------------------------------------------------------------------------------
   'Constant definitions
   '-------------------------------------------------------------------------------------------------
-  Const g_cnsArrowPoint As Integer = 15
+  Const g_cnsAllowPoint As Integer = 15
   ''' <summary>
   ''' Set only by GP_FormAdjustLocationSize1. FP_GetPositionDummy falls back to it when a saved size
   ''' has a zero side.
   ''' </summary>
-  Dim g_objDesigndSize As System.Drawing.Size = New System.Drawing.Size(800, 600)
+  Dim g_objDesignedSize As System.Drawing.Size = New System.Drawing.Size(800, 600)
 
   '*-----------------------------------------------------------------------------------------------*
   ' Overview  : Adjust Form-Location and -Size #1
@@ -20,9 +20,9 @@ Friend Module modAdjustLocationSize
   Friend Sub GP_FormAdjustLocationSize1(ByRef objForm As System.Windows.Forms.Form, _
       ByVal objSettingLocation As System.Drawing.Point, _
       ByVal objSettingSize As System.Drawing.Size, _
-      ByVal objDesigndSize As System.Drawing.Size)
-    'Store designd size
-    g_objDesigndSize = objDesigndSize
+      ByVal objDesignedSize As System.Drawing.Size)
+    'Store designed size
+    g_objDesignedSize = objDesignedSize
     'Check working in adjust
     If Not FP_CheckEnableAdjust(objForm, objSettingLocation) Then
       'It may be nothing to work or other routine working
@@ -33,8 +33,8 @@ Friend Module modAdjustLocationSize
     Dim objSize As System.Drawing.Size = objSettingSize
     ' Only 0 x 0 means no saved size; a single zero side is applied as is.
     If objSize.Width = 0 AndAlso objSize.Height = 0 Then
-      'Selected designd size
-      objSize = objDesigndSize
+      'Selected designed size
+      objSize = objDesignedSize
     End If
     objPosition = objSettingLocation
     'Check overlapping current screens
@@ -69,7 +69,7 @@ Friend Module modAdjustLocationSize
       ByRef objOwnerForm As System.Windows.Forms.Form, _
       ByVal objSettingLocation As System.Drawing.Point, _
       ByVal objSettingSize As System.Drawing.Size, _
-      ByVal objDesigndSize As System.Drawing.Size)
+      ByVal objDesignedSize As System.Drawing.Size)
     'Check working in adjust
     If Not FP_CheckEnableAdjust(objForm, objSettingLocation) Then
       'It may be nothing to work or other routine working
@@ -79,8 +79,8 @@ Friend Module modAdjustLocationSize
     Dim objPosition As System.Drawing.Point
     Dim objSize As System.Drawing.Size = objSettingSize
     If objSize.Width = 0 AndAlso objSize.Height = 0 Then
-      'Selected designd size
-      objSize = objDesigndSize
+      'Selected designed size
+      objSize = objDesignedSize
     End If
     objPosition = objSettingLocation
     'Check overlapping current screens
@@ -316,10 +316,10 @@ Friend Module modAdjustLocationSize
       ' Working area eclipse check
       ' Detect like 10x10 rectangle contained or overlapped into other. 
       '-----------------------------------------------------------------------------------------------
-      If objLocation.X >= (objWorkingArea.Location.X - g_cnsArrowPoint) AndAlso _
-          objRbPoint.X <= (objWorkingArea.Location.X + objWorkingArea.Width + g_cnsArrowPoint) AndAlso _
-          objLocation.Y >= (objWorkingArea.Location.Y - g_cnsArrowPoint) AndAlso _
-          objRbPoint.Y <= (objWorkingArea.Location.Y + objWorkingArea.Height + g_cnsArrowPoint) Then
+      If objLocation.X >= (objWorkingArea.Location.X - g_cnsAllowPoint) AndAlso _
+          objRbPoint.X <= (objWorkingArea.Location.X + objWorkingArea.Width + g_cnsAllowPoint) AndAlso _
+          objLocation.Y >= (objWorkingArea.Location.Y - g_cnsAllowPoint) AndAlso _
+          objRbPoint.Y <= (objWorkingArea.Location.Y + objWorkingArea.Height + g_cnsAllowPoint) Then
         blnFind = True
       End If
     Next
@@ -389,7 +389,7 @@ Friend Module modAdjustLocationSize
     'Adjust minimal rectangle of the current screen
     '-----------------------------------------------------------------------------------------------
     If objSettingSize.Width = 0 OrElse objSettingSize.Height = 0 Then
-      objSettingSize = g_objDesigndSize
+      objSettingSize = g_objDesignedSize
     End If
     With objWorkScreen.WorkingArea
       ' Centres the saved size on the current screen, e.g. area (1920,0,1280,984) and 800x600 give
