@@ -183,7 +183,7 @@ Friend Class dlgOmitPrinters
                     If lngLpIdx = lngDefaultIdx Then
                         '通常使うプリンタを混ぜるのを避ける為
                         .Cells(0).ReadOnly = True
-                        .Cells(0).Value = CObj(False)
+                        .Cells(0).Value = False
                         ' g_conColMax is the last column index, not a count, so 0 To 1 shades both
                         ' columns.
                         For lngColIdx = 0 To g_conColMax
@@ -193,9 +193,9 @@ Friend Class dlgOmitPrinters
                         .Cells(0).ReadOnly = False
                         ' Array.IndexOf needs an exact, case-sensitive match. prpOmitPrinter must
                         ' be set before the dialog is shown, because a Nothing array throws here.
-                        .Cells(0).Value = CObj(Array.IndexOf(g_tblOmitPrinter, strPrinter) >= 0)
+                        .Cells(0).Value = Array.IndexOf(g_tblOmitPrinter, strPrinter) >= 0
                     End If
-                    .Cells(1).Value = CObj(strPrinter)
+                    .Cells(1).Value = strPrinter
                 End With
                 lngLpIdx += 1
             End While

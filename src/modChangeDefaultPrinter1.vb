@@ -30,7 +30,7 @@ Module modChangeDefaultPrinter1
                     tblPrinters(intLast) = objPrinter("Name").ToString
                     ' Bit 0x4 of the WMI Win32_Printer Attributes value marks the current default
                     ' printer, so its position becomes the selected index.
-                    If (CInt(Convert.ToInt64(objPrinter("Attributes"))) And &H4) = &H4 Then
+                    If (CInt(objPrinter("Attributes")) And &H4) = &H4 Then
                         intSelectedIndex = intLast
                     End If
                 Next
@@ -106,7 +106,7 @@ Module modChangeDefaultPrinter1
         For Each objPrinter In objPrinters
             If objPrinter("Name").ToString = strDefaultPrinter Then
                 ' A returnValue of 0 means success; any other code goes into the message.
-                intRes = CInt(Convert.ToInt64(objPrinter.InvokeMethod("SetDefaultPrinter", Nothing, Nothing)("returnValue")))
+                intRes = CInt(objPrinter.InvokeMethod("SetDefaultPrinter", Nothing, Nothing)("returnValue"))
                 If intRes <> 0 Then
                     strMSG = "通常使うプリンタの変更に失敗しました。(" & intRes.ToString & ")"
                     GoTo APP_EXIT

@@ -510,7 +510,7 @@ Module modMessageBox2
             .Visible = blnVisible
             ' The DialogResult is boxed into Tag. Whoever closes the form must unbox it as
             ' DialogResult.
-            .Tag = CObj(intReturnValue)
+            .Tag = intReturnValue
 
         End With
 
