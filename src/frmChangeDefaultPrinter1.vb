@@ -503,7 +503,7 @@ Public Class frmChangeDefaultPrinter1
                 '以下、オリジナルの処理
 
                 '最小化を設定
-                g_intFormWindowStatus = 1
+                g_intFormWindowStatus = CInt(FormWindowState.Minimized)
 
                 ' With status 1, GP_ShowForm builds the tray menu and hides the window.
                 GP_ShowForm()
@@ -576,7 +576,7 @@ Public Class frmChangeDefaultPrinter1
                             'タスクトレイから出す
 
                             '最小化を解除
-                            g_intFormWindowStatus = 0
+                            g_intFormWindowStatus = CInt(FormWindowState.Normal)
                             GP_ShowForm()
 
 
@@ -688,7 +688,7 @@ Public Class frmChangeDefaultPrinter1
         g_tblListPrinters = FP_GetListPrinters(g_strDefaultPrinter, intSelectedIndex, g_tblOmitPrinters)
 
         '最小化状態でない場合
-        If (g_intFormWindowStatus = 0) Then
+        If (g_intFormWindowStatus = CInt(FormWindowState.Normal)) Then
 
             With CBO_PRINTERS
 
